@@ -276,7 +276,7 @@ Partial Class PP_GeneralSettings
             End If
             If cmbDefPrtlOut.SelectedIndex <= 0 Then
                 _genFun.RunScript(Me, "ShowError('Warning','Must Select A Default Outlet');", True)
-                cmbDefltPrtluser.Focus()
+                cmbDefPrtlOut.Focus()
                 Return
             End If
             ' Only -1 is rejected here. Index 0, the "------Select------" item, passes, so a lab
@@ -288,12 +288,12 @@ Partial Class PP_GeneralSettings
             End If
             If cmbDefPrtlDoc.SelectedIndex <= 0 Then
                 _genFun.RunScript(Me, "ShowError('Warning','Must Select A Default Doctor');", True)
-                cmbDefltPrtluser.Focus()
+                cmbDefPrtlDoc.Focus()
                 Return
             End If
             If cmbOpCounter.SelectedIndex <= 0 Then
                 _genFun.RunScript(Me, "ShowError('Warning','Must Select A OP Counter');", True)
-                cmbDefltPrtluser.Focus()
+                cmbOpCounter.Focus()
                 Return
             End If
             If cmbEnablePayment.SelectedValue = "Y" Then
@@ -787,6 +787,8 @@ Partial Class PP_GeneralSettings
             If cmbHospital.SelectedIndex > 0 Then
                 Clear()
                 FillPortalOPCounters()
+                FillPortalOutlets()
+                FillPortalLabBillingOutlets()
                 FillPortalDoctors()
                 LoadPaymentGateways()
                 LoadProcedures()
