@@ -23,12 +23,13 @@ Namespace Cylaza.Mediware.CAS.Core
         ''' <summary>
         ''' Has the browser run script once the page has loaded, after full and partial postbacks
         ''' alike, in call order. Each call with eachCall True is kept; with False the script runs
-        ''' once in the response however often it was asked for, as ShowDialog() must.
+        ''' once in the response however often it is asked for (the page's ShowDialog() calls). Each
+        ''' script ends with a semicolon, since a full page joins them in one script block.
         ''' </summary>
         Public Sub RunScript(ByVal page As Page, ByVal script As String, ByVal eachCall As Boolean)
             Dim count As Integer = CInt(page.Items("RunScript")) + 1
             page.Items("RunScript") = count
-            ScriptManager.RegisterStartupScript(page, GetType(GenFunction), If(eachCall, "RunScript" & count, script), script, True)
+            ScriptManager.RegisterStartupScript(page, GetType(GenFunction), If(eachCall, "RunScript" & count, script), script & ";", True)
         End Sub
     End Class
 
