@@ -13,7 +13,7 @@ fastcgi_port=${FASTCGI_PORT:-9123}
 url=http://127.0.0.1:$site_port
 
 install() {
-    local packages="mono-complete mono-fastcgi-server4 libmono-sqlite4.0-cil nginx-light sqlite3"
+    local packages="mono-complete mono-fastcgi-server4 libmono-sqlite4.0-cil nginx-light sqlite3 curl"
     if ! dpkg -s $packages > /dev/null 2>&1; then
         apt-get update -qq
         DEBIAN_FRONTEND=noninteractive apt-get install -y -qq $packages > /dev/null
