@@ -94,8 +94,8 @@ case "${1:-}" in
         build
         rm -f "$db"
         create_database
-        start
         trap stop EXIT
+        start
         SITE_URL=$url PORTAL_DB=$db dotnet test "$root/tests/Tests.vbproj" -nologo
         ;;
     *)
