@@ -55,21 +55,33 @@ Public Class Browser
         Next
         For Each list As Match In Regex.Matches(Html, "<select\b([^>]*)>(.*?)</select>", RegexOptions.Singleline)
             Dim a = Attributes(list.Groups(1).Value)
-            Dim chosen As String = Selected(a("name"))
+            Dim chosen As String = Selected(list)
             If Not a.ContainsKey("disabled") AndAlso chosen IsNot Nothing Then Fields(a("name")) = chosen
         Next
         Return Me
     End Function
 
-    ''' <summary>The values of a list's options, and the one selected (a list shows its first when none is).</summary>
+    ''' <summary>The values of a list's options.</summary>
     Public Function Options(ByVal name As String) As List(Of String)
-        Dim list As Match = Regex.Match(Html, "<select name=""" & Regex.Escape(name) & """[^>]*>(.*?)</select>", RegexOptions.Singleline)
-        Return Regex.Matches(list.Groups(1).Value, "<option\b([^>]*)>").Select(Function(o) Attributes(o.Groups(1).Value)("value")).ToList()
+        Return OptionTags(List(name)).Select(Function(o) o("value")).ToList()
     End Function
 
     Public Function Selected(ByVal name As String) As String
-        Dim list As Match = Regex.Match(Html, "<select name=""" & Regex.Escape(name) & """([^>]*)>(.*?)</select>", RegexOptions.Singleline)
-        Dim picked = Regex.Matches(list.Groups(2).Value, "<option\b([^>]*)>").Select(Function(o) Attributes(o.Groups(1).Value)).ToList()
+        Return Selected(List(name))
+    End Function
+
+    ''' <summary>A list's select tag: Groups(1) holds its attributes, Groups(2) its options.</summary>
+    Private Function List(ByVal name As String) As Match
+        Return Regex.Match(Html, "<select name=""" & Regex.Escape(name) & """([^>]*)>(.*?)</select>", RegexOptions.Singleline)
+    End Function
+
+    Private Shared Function OptionTags(ByVal list As Match) As List(Of Dictionary(Of String, String))
+        Return Regex.Matches(list.Groups(2).Value, "<option\b([^>]*)>").Select(Function(o) Attributes(o.Groups(1).Value)).ToList()
+    End Function
+
+    ''' <summary>The selected option's value; a single list shows its first option when none is selected.</summary>
+    Private Shared Function Selected(ByVal list As Match) As String
+        Dim picked = OptionTags(list)
         If picked.Count = 0 OrElse list.Groups(1).Value.Contains("multiple") Then Return picked.Where(Function(o) o.ContainsKey("selected")).Select(Function(o) o("value")).FirstOrDefault()
         Return If(picked.FirstOrDefault(Function(o) o.ContainsKey("selected")), picked(0))("value")
     End Function
