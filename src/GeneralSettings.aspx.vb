@@ -567,14 +567,14 @@ Partial Class PP_GeneralSettings
                             lstPhysicalFolders.DataTextField = "PHY_DESC"
                             lstPhysicalFolders.DataValueField = "PHY_SLNO"
                             lstPhysicalFolders.DataBind()
+                            ' Each loaded folder number is appended to hidSelids as ",n", after
+                            ' whatever the field already held.
+                            Dim _SelIds As String = hidSelids.Value
+                            For Each drr As DataRow In _mDt.Rows
+                                _SelIds = _SelIds & "," & drr("PHY_SLNO").ToString.Trim
+                            Next
+                            hidSelids.Value = _SelIds
                         End If
-                        ' Each loaded folder number is appended to hidSelids as ",n", after
-                        ' whatever the field already held.
-                        Dim _SelIds As String = hidSelids.Value
-                        For Each drr As DataRow In _mDt.Rows
-                            _SelIds = _SelIds & "," & drr("PHY_SLNO").ToString.Trim
-                        Next
-                        hidSelids.Value = _SelIds
                         DivPhysicalFolderMapping.Style.Remove("display")
                     Else
                         DivPhysicalFolderMapping.Style.Add("display", "none")
@@ -600,9 +600,11 @@ Partial Class PP_GeneralSettings
                 Else
                     txtDefCountryCode.Value = _dtSettings.Rows(0).Item("PSC_DEFCOUNTRYCODE")
                 End If
-                ' PSC_RESULTAFTERDRVIEW is assigned without a null check, unlike the columns
-                ' around it.
-                cmbDrView.SelectedValue = _dtSettings.Rows(0).Item("PSC_RESULTAFTERDRVIEW")
+                If IsDBNull(_dtSettings.Rows(0).Item("PSC_RESULTAFTERDRVIEW")) Then
+                    cmbDrView.SelectedIndex = 1
+                Else
+                    cmbDrView.SelectedValue = _dtSettings.Rows(0).Item("PSC_RESULTAFTERDRVIEW")
+                End If
                 If Not IsDBNull(_dtSettings.Rows(0).Item("PSC_OPCNTRCODE")) Then
                     cmbOpCounter.SelectedValue = _dtSettings.Rows(0).Item("PSC_OPCNTRCODE")
                 Else
@@ -771,6 +773,8 @@ Partial Class PP_GeneralSettings
             chkDepAGUser.Checked = False
             txtAdvAmount.Value = String.Empty
             txtConsAmount.Value = String.Empty
+            chkNewReg.Checked = False
+            txtNewRegAmount.Value = String.Empty
             txtTotal.Value = String.Empty
             cmbEnablePayment.SelectedValue = "N"
             txtLocation.Value = ""
@@ -882,11 +886,11 @@ Partial Class PP_GeneralSettings
                 Dim _SelItem As String = hidSelids.Value
                 For Each item As String In lstDeleted
                     If _SelItem.Contains(item) = True Then
-                        _SelItem = _SelItem.Replace("," & item, "")
+                        _SelItem = String.Join(",", _SelItem.Split(","c).Where(Function(id) id <> item))
                     End If
                 Next
-                ' Removed numbers are taken out of hidSelids as ",n" pieces, and any trailing
-                ' comma is trimmed.
+                ' Removed numbers are taken out of hidSelids as whole ",n" pieces, and any
+                ' trailing comma is trimmed.
                 hidSelids.Value = _SelItem.TrimEnd(","c)
             Else
                 _genFun.RunScript(Me, "ShowError('Warning',' Please Select an Item to Remove');", True)
