@@ -141,10 +141,8 @@ Namespace ASP
 
         <System.Diagnostics.DebuggerNonUserCode()> _
         Private Sub __BuildControl__control3(ByVal __ctrl As ListItemCollection)
-            Dim firstItem As ListItem = Me.__BuildControl__control4()
-            __ctrl.Add(firstItem)
-            Dim secondItem As ListItem = Me.__BuildControl__control5()
-            __ctrl.Add(secondItem)
+            __ctrl.Add(Me.__BuildControl__control4())
+            __ctrl.Add(Me.__BuildControl__control5())
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()> _
@@ -196,10 +194,8 @@ Namespace ASP
 
         <System.Diagnostics.DebuggerNonUserCode()> _
         Private Sub __BuildControl__control6(ByVal __ctrl As ListItemCollection)
-            Dim firstItem As ListItem = Me.__BuildControl__control7()
-            __ctrl.Add(firstItem)
-            Dim secondItem As ListItem = Me.__BuildControl__control8()
-            __ctrl.Add(secondItem)
+            __ctrl.Add(Me.__BuildControl__control7())
+            __ctrl.Add(Me.__BuildControl__control8())
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()> _
@@ -234,10 +230,8 @@ Namespace ASP
 
         <System.Diagnostics.DebuggerNonUserCode()> _
         Private Sub __BuildControl__control9(ByVal __ctrl As ListItemCollection)
-            Dim firstItem As ListItem = Me.__BuildControl__control10()
-            __ctrl.Add(firstItem)
-            Dim secondItem As ListItem = Me.__BuildControl__control11()
-            __ctrl.Add(secondItem)
+            __ctrl.Add(Me.__BuildControl__control10())
+            __ctrl.Add(Me.__BuildControl__control11())
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()> _
@@ -272,10 +266,8 @@ Namespace ASP
 
         <System.Diagnostics.DebuggerNonUserCode()> _
         Private Sub __BuildControl__control12(ByVal __ctrl As ListItemCollection)
-            Dim firstItem As ListItem = Me.__BuildControl__control13()
-            __ctrl.Add(firstItem)
-            Dim secondItem As ListItem = Me.__BuildControl__control14()
-            __ctrl.Add(secondItem)
+            __ctrl.Add(Me.__BuildControl__control13())
+            __ctrl.Add(Me.__BuildControl__control14())
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()> _
@@ -310,10 +302,8 @@ Namespace ASP
 
         <System.Diagnostics.DebuggerNonUserCode()> _
         Private Sub __BuildControl__control15(ByVal __ctrl As ListItemCollection)
-            Dim firstItem As ListItem = Me.__BuildControl__control16()
-            __ctrl.Add(firstItem)
-            Dim secondItem As ListItem = Me.__BuildControl__control17()
-            __ctrl.Add(secondItem)
+            __ctrl.Add(Me.__BuildControl__control16())
+            __ctrl.Add(Me.__BuildControl__control17())
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()> _
@@ -348,10 +338,8 @@ Namespace ASP
 
         <System.Diagnostics.DebuggerNonUserCode()> _
         Private Sub __BuildControl__control18(ByVal __ctrl As ListItemCollection)
-            Dim firstItem As ListItem = Me.__BuildControl__control19()
-            __ctrl.Add(firstItem)
-            Dim secondItem As ListItem = Me.__BuildControl__control20()
-            __ctrl.Add(secondItem)
+            __ctrl.Add(Me.__BuildControl__control19())
+            __ctrl.Add(Me.__BuildControl__control20())
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()> _
@@ -386,10 +374,8 @@ Namespace ASP
 
         <System.Diagnostics.DebuggerNonUserCode()> _
         Private Sub __BuildControl__control21(ByVal __ctrl As ListItemCollection)
-            Dim firstItem As ListItem = Me.__BuildControl__control22()
-            __ctrl.Add(firstItem)
-            Dim secondItem As ListItem = Me.__BuildControl__control23()
-            __ctrl.Add(secondItem)
+            __ctrl.Add(Me.__BuildControl__control22())
+            __ctrl.Add(Me.__BuildControl__control23())
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()> _
@@ -424,10 +410,8 @@ Namespace ASP
 
         <System.Diagnostics.DebuggerNonUserCode()> _
         Private Sub __BuildControl__control24(ByVal __ctrl As ListItemCollection)
-            Dim firstItem As ListItem = Me.__BuildControl__control25()
-            __ctrl.Add(firstItem)
-            Dim secondItem As ListItem = Me.__BuildControl__control26()
-            __ctrl.Add(secondItem)
+            __ctrl.Add(Me.__BuildControl__control25())
+            __ctrl.Add(Me.__BuildControl__control26())
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()> _
@@ -462,10 +446,8 @@ Namespace ASP
 
         <System.Diagnostics.DebuggerNonUserCode()> _
         Private Sub __BuildControl__control27(ByVal __ctrl As ListItemCollection)
-            Dim firstItem As ListItem = Me.__BuildControl__control28()
-            __ctrl.Add(firstItem)
-            Dim secondItem As ListItem = Me.__BuildControl__control29()
-            __ctrl.Add(secondItem)
+            __ctrl.Add(Me.__BuildControl__control28())
+            __ctrl.Add(Me.__BuildControl__control29())
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()> _
@@ -500,10 +482,8 @@ Namespace ASP
 
         <System.Diagnostics.DebuggerNonUserCode()> _
         Private Sub __BuildControl__control30(ByVal __ctrl As ListItemCollection)
-            Dim firstItem As ListItem = Me.__BuildControl__control31()
-            __ctrl.Add(firstItem)
-            Dim secondItem As ListItem = Me.__BuildControl__control32()
-            __ctrl.Add(secondItem)
+            __ctrl.Add(Me.__BuildControl__control31())
+            __ctrl.Add(Me.__BuildControl__control32())
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()> _
@@ -568,10 +548,8 @@ Namespace ASP
 
         <System.Diagnostics.DebuggerNonUserCode()> _
         Private Sub __BuildControl__control33(ByVal __ctrl As ListItemCollection)
-            Dim firstItem As ListItem = Me.__BuildControl__control34()
-            __ctrl.Add(firstItem)
-            Dim secondItem As ListItem = Me.__BuildControl__control35()
-            __ctrl.Add(secondItem)
+            __ctrl.Add(Me.__BuildControl__control34())
+            __ctrl.Add(Me.__BuildControl__control35())
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()> _
@@ -606,10 +584,8 @@ Namespace ASP
 
         <System.Diagnostics.DebuggerNonUserCode()> _
         Private Sub __BuildControl__control36(ByVal __ctrl As ListItemCollection)
-            Dim firstItem As ListItem = Me.__BuildControl__control37()
-            __ctrl.Add(firstItem)
-            Dim secondItem As ListItem = Me.__BuildControl__control38()
-            __ctrl.Add(secondItem)
+            __ctrl.Add(Me.__BuildControl__control37())
+            __ctrl.Add(Me.__BuildControl__control38())
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()> _
@@ -717,10 +693,8 @@ Namespace ASP
 
         <System.Diagnostics.DebuggerNonUserCode()> _
         Private Sub __BuildControl__control39(ByVal __ctrl As ListItemCollection)
-            Dim firstItem As ListItem = Me.__BuildControl__control40()
-            __ctrl.Add(firstItem)
-            Dim secondItem As ListItem = Me.__BuildControl__control41()
-            __ctrl.Add(secondItem)
+            __ctrl.Add(Me.__BuildControl__control40())
+            __ctrl.Add(Me.__BuildControl__control41())
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()> _
@@ -755,10 +729,8 @@ Namespace ASP
 
         <System.Diagnostics.DebuggerNonUserCode()> _
         Private Sub __BuildControl__control42(ByVal __ctrl As ListItemCollection)
-            Dim firstItem As ListItem = Me.__BuildControl__control43()
-            __ctrl.Add(firstItem)
-            Dim secondItem As ListItem = Me.__BuildControl__control44()
-            __ctrl.Add(secondItem)
+            __ctrl.Add(Me.__BuildControl__control43())
+            __ctrl.Add(Me.__BuildControl__control44())
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()> _
@@ -883,29 +855,21 @@ Namespace ASP
             Dim parser As IParserAccessor = CType(ctrl, IParserAccessor)
             ' Offset 0 and length 280 take the first slice of the string resource.
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(0, 280, True))
-            Dim physicalFile As HtmlInputText = Me.__BuildControltxtPhysicalFile()
-            parser.AddParsedSubObject(physicalFile)
+            parser.AddParsedSubObject(Me.__BuildControltxtPhysicalFile())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                            "))
-            Dim fileNo As HtmlInputHidden = Me.__BuildControlhidFileNo()
-            parser.AddParsedSubObject(fileNo)
+            parser.AddParsedSubObject(Me.__BuildControlhidFileNo())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                            "))
-            Dim selIds As HtmlInputHidden = Me.__BuildControlhidSelids()
-            parser.AddParsedSubObject(selIds)
+            parser.AddParsedSubObject(Me.__BuildControlhidSelids())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                            "))
-            Dim addPermission As HtmlGenericControl = Me.__BuildControlbtnAddFolderPermission()
-            parser.AddParsedSubObject(addPermission)
+            parser.AddParsedSubObject(Me.__BuildControlbtnAddFolderPermission())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                            "))
-            Dim permit As HtmlInputButton = Me.__BuildControlbtnpermit()
-            parser.AddParsedSubObject(permit)
+            parser.AddParsedSubObject(Me.__BuildControlbtnpermit())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        </div>" & vbCrLf & "                        <div style=""width: 40%; float: left; height: 140px; padding: 5px; margin-left: 2%;"">" & vbCrLf & "                            Permitted Folders for Patient View" & vbCrLf & "                            "))
-            Dim folders As ListBox = Me.__BuildControllstPhysicalFolders()
-            parser.AddParsedSubObject(folders)
+            parser.AddParsedSubObject(Me.__BuildControllstPhysicalFolders())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                            "))
-            Dim removePermission As HtmlGenericControl = Me.__BuildControlbtnRemoveFolderPermission()
-            parser.AddParsedSubObject(removePermission)
+            parser.AddParsedSubObject(Me.__BuildControlbtnRemoveFolderPermission())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                            "))
-            Dim removeButton As HtmlInputButton = Me.__BuildControlbtnremove()
-            parser.AddParsedSubObject(removeButton)
+            parser.AddParsedSubObject(Me.__BuildControlbtnremove())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        </div>" & vbCrLf & "                    "))
             Return ctrl
         End Function
@@ -1115,9 +1079,8 @@ Namespace ASP
             ctrl.ID = "lnkName"
             ctrl.CommandName = "ViewDetails"
             CType(ctrl, IAttributeAccessor).SetAttribute("Style", "color: #727272;")
-            Dim nameLiteral As DataBoundLiteralControl = Me.__BuildControl__control49()
             Dim parser As IParserAccessor = CType(ctrl, IParserAccessor)
-            parser.AddParsedSubObject(nameLiteral)
+            parser.AddParsedSubObject(Me.__BuildControl__control49())
             AddHandler ctrl.DataBinding, AddressOf Me.__DataBinding__control48
             Return ctrl
         End Function
@@ -1215,21 +1178,15 @@ Namespace ASP
             ' (lnkName, hidpgcode, hidpgcdesc, chkDefault) and are not stored in page fields. Each
             ' RepeaterItem is a naming container, so the IDs can repeat per row, and server code
             ' reaches them through FindControl on the item.
-            Dim rowLiteral As DataBoundLiteralControl = Me.__BuildControl__control47()
             Dim parser As IParserAccessor = CType(__ctrl, IParserAccessor)
-            parser.AddParsedSubObject(rowLiteral)
-            Dim nameLink As LinkButton = Me.__BuildControl__control48()
-            parser.AddParsedSubObject(nameLink)
+            parser.AddParsedSubObject(Me.__BuildControl__control47())
+            parser.AddParsedSubObject(Me.__BuildControl__control48())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                                    "))
-            Dim codeHidden As HtmlInputHidden = Me.__BuildControl__control50()
-            parser.AddParsedSubObject(codeHidden)
+            parser.AddParsedSubObject(Me.__BuildControl__control50())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                                    "))
-            Dim descHidden As HtmlInputHidden = Me.__BuildControl__control51()
-            parser.AddParsedSubObject(descHidden)
-            Dim detailsLiteral As DataBoundLiteralControl = Me.__BuildControl__control52()
-            parser.AddParsedSubObject(detailsLiteral)
-            Dim defaultCheck As HtmlInputCheckBox = Me.__BuildControl__control53()
-            parser.AddParsedSubObject(defaultCheck)
+            parser.AddParsedSubObject(Me.__BuildControl__control51())
+            parser.AddParsedSubObject(Me.__BuildControl__control52())
+            parser.AddParsedSubObject(Me.__BuildControl__control53())
             ' This closes the last cell and the row opened by the first literal of this template.
             ' The opening and closing parts must stay in step, or the table breaks.
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                                </td>" & vbCrLf & "                                            </tr>" & vbCrLf & "                                        "))
@@ -1268,8 +1225,7 @@ Namespace ASP
             Dim parser As IParserAccessor = CType(ctrl, IParserAccessor)
             ' Offset 1638 and length 377 start where the repeater header's slice ends.
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(1638, 377, True))
-            Dim gatewayList As Repeater = Me.__BuildControlRptPGList()
-            parser.AddParsedSubObject(gatewayList)
+            parser.AddParsedSubObject(Me.__BuildControlRptPGList())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                </div>" & vbCrLf & "                            "))
             Return ctrl
         End Function
@@ -1285,46 +1241,33 @@ Namespace ASP
             CType(ctrl, IAttributeAccessor).SetAttribute("style", "width: 99%;" & vbCrLf & "                        margin-left: 0px; margin-top: 10px; display: none;")
             Dim parser As IParserAccessor = CType(ctrl, IParserAccessor)
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(2015, 390, True))
-            Dim advCheck As HtmlInputCheckBox = Me.__BuildControlchkAdv()
-            parser.AddParsedSubObject(advCheck)
+            parser.AddParsedSubObject(Me.__BuildControlchkAdv())
             ' The label targets chkAdv by its literal ID. The same rule applies to the labels for
             ' chkCons, chkNewReg and chkEnablePG below.
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                <label for=""chkAdv"" style=""cursor:pointer;"">" & vbCrLf & "                                    <b>For Advance Booking</b></label>" & vbCrLf & "                                "))
-            Dim advProcedure As DropDownList = Me.__BuildControlcmbAdvProcedure()
-            parser.AddParsedSubObject(advProcedure)
+            parser.AddParsedSubObject(Me.__BuildControlcmbAdvProcedure())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                "))
-            Dim advAmount As HtmlInputText = Me.__BuildControltxtAdvAmount()
-            parser.AddParsedSubObject(advAmount)
+            parser.AddParsedSubObject(Me.__BuildControltxtAdvAmount())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                <div class=""Clear"">" & vbCrLf & "                                </div>" & vbCrLf & "                                "))
-            Dim consCheck As HtmlInputCheckBox = Me.__BuildControlchkCons()
-            parser.AddParsedSubObject(consCheck)
+            parser.AddParsedSubObject(Me.__BuildControlchkCons())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                <label for=""chkCons"" style=""cursor:pointer;"">" & vbCrLf & "                                    <b>For Consultation</b></label>" & vbCrLf & "                                "))
-            Dim consProcedure As DropDownList = Me.__BuildControlcmbConsProcedure()
-            parser.AddParsedSubObject(consProcedure)
+            parser.AddParsedSubObject(Me.__BuildControlcmbConsProcedure())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                "))
-            Dim consAmount As HtmlInputText = Me.__BuildControltxtConsAmount()
-            parser.AddParsedSubObject(consAmount)
+            parser.AddParsedSubObject(Me.__BuildControltxtConsAmount())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                <div class=""Clear"">" & vbCrLf & "                                </div>" & vbCrLf & "                                 "))
-            Dim newRegCheck As HtmlInputCheckBox = Me.__BuildControlchkNewReg()
-            parser.AddParsedSubObject(newRegCheck)
+            parser.AddParsedSubObject(Me.__BuildControlchkNewReg())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                 <label for=""chkNewReg"" style=""cursor:pointer;"">" & vbCrLf & "                                    <b>For New Registration</b></label>" & vbCrLf & "                                "))
-            Dim newRegProcedure As DropDownList = Me.__BuildControlcmbNewRegProcedure()
-            parser.AddParsedSubObject(newRegProcedure)
+            parser.AddParsedSubObject(Me.__BuildControlcmbNewRegProcedure())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                "))
-            Dim newRegAmount As HtmlInputText = Me.__BuildControltxtNewRegAmount()
-            parser.AddParsedSubObject(newRegAmount)
+            parser.AddParsedSubObject(Me.__BuildControltxtNewRegAmount())
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(2405, 292, True))
-            Dim total As HtmlInputText = Me.__BuildControltxtTotal()
-            parser.AddParsedSubObject(total)
+            parser.AddParsedSubObject(Me.__BuildControltxtTotal())
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(2697, 548, True))
-            Dim enablePG As HtmlInputCheckBox = Me.__BuildControlchkEnablePG()
-            parser.AddParsedSubObject(enablePG)
+            parser.AddParsedSubObject(Me.__BuildControlchkEnablePG())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                <label for=""chkEnablePG"">" & vbCrLf & "                                    <b>Enable Payment Gateway</b></label>" & vbCrLf & "                                "))
-            Dim depAGUser As HtmlInputCheckBox = Me.__BuildControlchkDepAGUser()
-            parser.AddParsedSubObject(depAGUser)
+            parser.AddParsedSubObject(Me.__BuildControlchkDepAGUser())
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(3245, 284, True))
-            Dim pgDetails As HtmlGenericControl = Me.__BuildControldivPGDetails()
-            parser.AddParsedSubObject(pgDetails)
+            parser.AddParsedSubObject(Me.__BuildControldivPGDetails())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        </div>" & vbCrLf & "                    "))
             Return ctrl
         End Function
@@ -1531,144 +1474,100 @@ Namespace ASP
             Dim parser As IParserAccessor = CType(__ctrl, IParserAccessor)
             ' Offset 3529 and length 446 continue directly from the slice ending at 3529.
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(3529, 446, True))
-            Dim hospital As DropDownList = Me.__BuildControlcmbHospital()
-            parser.AddParsedSubObject(hospital)
+            parser.AddParsedSubObject(Me.__BuildControlcmbHospital())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & vbCrLf & "                        "))
-            Dim defaultHospital As HtmlInputCheckBox = Me.__BuildControlchkDefualtHospital()
-            parser.AddParsedSubObject(defaultHospital)
+            parser.AddParsedSubObject(Me.__BuildControlchkDefualtHospital())
             ' The label's for attribute targets the checkbox ID as written. It keeps working only
             ' while the checkbox's client ID equals its server ID, so moving the checkbox into a
             ' naming container would break the link.
             parser.AddParsedSubObject(New LiteralControl("<label for=""chkDefualtHospital"" style=""cursor:pointer;""> Mark as default</label>" & vbCrLf & "                    </div>" & vbCrLf & "                </div>" & vbCrLf & "                <div class=""clear"">" & vbCrLf & "                </div>" & vbCrLf & "                "))
-            Dim mainMsg As HtmlGenericControl = Me.__BuildControlDivMainMsg()
-            parser.AddParsedSubObject(mainMsg)
+            parser.AddParsedSubObject(Me.__BuildControlDivMainMsg())
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(3975, 427, True))
-            Dim appGraceDays As HtmlInputText = Me.__BuildControltxtAppGraceDays()
-            parser.AddParsedSubObject(appGraceDays)
+            parser.AddParsedSubObject(Me.__BuildControltxtAppGraceDays())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        </div>" & vbCrLf & "                        <div class=""option_box W40 FLL"">" & vbCrLf & "                            Allow <b>New User Registration</b>" & vbCrLf & "                            "))
-            Dim allowNewUser As DropDownList = Me.__BuildControlcmbAllownewuser()
-            parser.AddParsedSubObject(allowNewUser)
+            parser.AddParsedSubObject(Me.__BuildControlcmbAllownewuser())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        </div>" & vbCrLf & "                        <div class=""option_box W40 FLL"" style=""width: 100%"">" & vbCrLf & "                            Appointment <b>Advance Booking Days</b>" & vbCrLf & "                            "))
-            Dim advBookDays As HtmlInputText = Me.__BuildControltxtAdvbookdays()
-            parser.AddParsedSubObject(advBookDays)
+            parser.AddParsedSubObject(Me.__BuildControltxtAdvbookdays())
             parser.AddParsedSubObject(New LiteralControl("                            " & vbCrLf & "                        </div>" & vbCrLf & "                        <div class=""option_box W40 FLL"">" & vbCrLf & "                            Enable <b>Lab Result View</b>" & vbCrLf & "                            "))
-            Dim labResultView As DropDownList = Me.__BuildControlcmbLabResultView()
-            parser.AddParsedSubObject(labResultView)
+            parser.AddParsedSubObject(Me.__BuildControlcmbLabResultView())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        </div>" & vbCrLf & "                        <div class=""option_box W40 FLL"">" & vbCrLf & "                            Enable <b>Tabular Lab Result View</b>" & vbCrLf & "                            "))
-            Dim tabLabResult As DropDownList = Me.__BuildControlcmbTabLabResult()
-            parser.AddParsedSubObject(tabLabResult)
+            parser.AddParsedSubObject(Me.__BuildControlcmbTabLabResult())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        </div>" & vbCrLf & "                        <div class=""option_box  W40 FLL"">" & vbCrLf & "                            Enable <b>Radiology Result View</b>" & vbCrLf & "                            "))
-            Dim enableRadResult As DropDownList = Me.__BuildControlcmbEnableRadResult()
-            parser.AddParsedSubObject(enableRadResult)
+            parser.AddParsedSubObject(Me.__BuildControlcmbEnableRadResult())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        </div>" & vbCrLf & "                        <div class=""option_box W40 FLL"" style=""width: 100%"">" & vbCrLf & "                            Enable <b>Blood Donor</b> Registration" & vbCrLf & "                            "))
-            Dim donorReg As DropDownList = Me.__BuildControlcmbDonorReg()
-            parser.AddParsedSubObject(donorReg)
+            parser.AddParsedSubObject(Me.__BuildControlcmbDonorReg())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        </div>" & vbCrLf & "                        <div class=""option_box W40 FLL"" style=""width: 100%"">" & vbCrLf & "                            Enable <b>Consultation History</b>" & vbCrLf & "                            "))
-            Dim treatment As DropDownList = Me.__BuildControlcmbTreatment()
-            parser.AddParsedSubObject(treatment)
+            parser.AddParsedSubObject(Me.__BuildControlcmbTreatment())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        </div>" & vbCrLf & "                        <div class=""option_box W40 FLL"" style=""width: 100%"">" & vbCrLf & "                            Enable outpatient <b>Package Booking</b>" & vbCrLf & "                            "))
-            Dim opPackage As DropDownList = Me.__BuildControlcmbOPPackage()
-            parser.AddParsedSubObject(opPackage)
+            parser.AddParsedSubObject(Me.__BuildControlcmbOPPackage())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        </div>" & vbCrLf & "                        <div class=""option_box W40 FLL"" style=""width: 100%"">" & vbCrLf & "                            Enable Patient <b>File Attachments</b>" & vbCrLf & "                            "))
-            Dim fileAttachments As DropDownList = Me.__BuildControlcmbPatientFileAttachments()
-            parser.AddParsedSubObject(fileAttachments)
+            parser.AddParsedSubObject(Me.__BuildControlcmbPatientFileAttachments())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        </div>" & vbCrLf & "                        <div class=""option_box W40 FLL"" style=""width: 100%"">" & vbCrLf & "                            Result View <b>After Doctor Verification</b>" & vbCrLf & "                            "))
-            Dim drView As DropDownList = Me.__BuildControlcmbDrView()
-            parser.AddParsedSubObject(drView)
+            parser.AddParsedSubObject(Me.__BuildControlcmbDrView())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        </div>" & vbCrLf & "                        <div class=""option_box W40 FLL"" style=""width: 100%"">" & vbCrLf & "                            Enable Patient <b>Mobile Validation</b>" & vbCrLf & "                            "))
-            Dim mobileValidation As DropDownList = Me.__BuildControlcmbMobileValidation()
-            parser.AddParsedSubObject(mobileValidation)
+            parser.AddParsedSubObject(Me.__BuildControlcmbMobileValidation())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        </div>" & vbCrLf & "                        <div class=""option_box W40 FLL"" style=""width: 100%"">" & vbCrLf & "                            No of <b>Valid Digits</b>" & vbCrLf & "                            "))
-            Dim validDigits As HtmlInputText = Me.__BuildControltxtnoofValidDigits()
-            parser.AddParsedSubObject(validDigits)
+            parser.AddParsedSubObject(Me.__BuildControltxtnoofValidDigits())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        </div>" & vbCrLf & "                        <div class=""option_box W40 FLL"" style=""width: 100%"">" & vbCrLf & "                            Default <b>Country Code</b>" & vbCrLf & "                            "))
-            Dim countryCode As HtmlInputText = Me.__BuildControltxtDefCountryCode()
-            parser.AddParsedSubObject(countryCode)
+            parser.AddParsedSubObject(Me.__BuildControltxtDefCountryCode())
             ' The HTML comment at the start of this literal reaches the browser but has no effect.
             ' txtDefCountryCode has no keypress handler, unlike the other number boxes.
             parser.AddParsedSubObject(New LiteralControl("<!--onkeypress=""return numOnly(event);""-->" & vbCrLf & "                        </div>" & vbCrLf & "                        <div class=""option_box  W40 FLL"">" & vbCrLf & "                            Enable <b>Payment For Appointment</b>" & vbCrLf & "                            "))
-            Dim enablePayment As DropDownList = Me.__BuildControlcmbEnablePayment()
-            parser.AddParsedSubObject(enablePayment)
+            parser.AddParsedSubObject(Me.__BuildControlcmbEnablePayment())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        </div>" & vbCrLf & "                         <div class=""option_box  W40 FLL"">" & vbCrLf & "                            Enable <b>Distributed Database</b>" & vbCrLf & "                            "))
-            Dim distDb As DropDownList = Me.__BuildControlcmbDistDb()
-            parser.AddParsedSubObject(distDb)
+            parser.AddParsedSubObject(Me.__BuildControlcmbDistDb())
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(4402, 289, True))
-            Dim portalUser As DropDownList = Me.__BuildControlcmbDefltPrtluser()
-            parser.AddParsedSubObject(portalUser)
+            parser.AddParsedSubObject(Me.__BuildControlcmbDefltPrtluser())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        </div>" & vbCrLf & "                        <div class=""option_box W40 FLL"" style=""width: 100%"">" & vbCrLf & "                            Default <b>Portal Outlet</b>" & vbCrLf & "                            "))
-            Dim portalOutlet As DropDownList = Me.__BuildControlcmbDefPrtlOut()
-            parser.AddParsedSubObject(portalOutlet)
+            parser.AddParsedSubObject(Me.__BuildControlcmbDefPrtlOut())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        </div>" & vbCrLf & "                        <div class=""option_box W40 FLL"" style=""width: 100%"">" & vbCrLf & "                            Default <b>Billing Outlet</b>" & vbCrLf & "                            "))
-            Dim labOutlet As DropDownList = Me.__BuildControlcmbDefLabOut()
-            parser.AddParsedSubObject(labOutlet)
+            parser.AddParsedSubObject(Me.__BuildControlcmbDefLabOut())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        </div>" & vbCrLf & "                        <div class=""option_box  W40 FLL"">" & vbCrLf & "                            Default <b>Portal Doctor</b>" & vbCrLf & "                            "))
-            Dim portalDoctor As DropDownList = Me.__BuildControlcmbDefPrtlDoc()
-            parser.AddParsedSubObject(portalDoctor)
+            parser.AddParsedSubObject(Me.__BuildControlcmbDefPrtlDoc())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        </div>" & vbCrLf & vbCrLf & "                        <div class=""option_box  W40 FLL"" style=""height:4%;"">" & vbCrLf & "                            Default <b>Portal OP Counter</b>" & vbCrLf & "                            "))
-            Dim opCounter As DropDownList = Me.__BuildControlcmbOpCounter()
-            parser.AddParsedSubObject(opCounter)
+            parser.AddParsedSubObject(Me.__BuildControlcmbOpCounter())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        </div>" & vbCrLf & vbCrLf & "                         <div class=""option_box  W40 FLL""  style=""width: 100%"">" & vbCrLf & "                             <b>Location</b>" & vbCrLf & "                          "))
-            Dim location As HtmlInputText = Me.__BuildControltxtLocation()
-            parser.AddParsedSubObject(location)
+            parser.AddParsedSubObject(Me.__BuildControltxtLocation())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        </div>" & vbCrLf & "                        <div class=""option_box  W40 FLL"">" & vbCrLf & "                            Enable <b>OTP Generation</b>" & vbCrLf & "                            "))
-            Dim otpGeneration As DropDownList = Me.__BuildControlcmbOTPGeneration()
-            parser.AddParsedSubObject(otpGeneration)
+            parser.AddParsedSubObject(Me.__BuildControlcmbOTPGeneration())
             ' The insurance list is hidden only by CSS. It is still posted with every submit and
             ' keeps its "N" default unless something changes it.
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        </div>" & vbCrLf & "                       <div class=""option_box  W40 FLL"" style=""display:none;"">" & vbCrLf & "                            Enable <b>Insurance Validation</b>" & vbCrLf & "                            "))
-            Dim insurance As DropDownList = Me.__BuildControlddlinsurance()
-            parser.AddParsedSubObject(insurance)
+            parser.AddParsedSubObject(Me.__BuildControlddlinsurance())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        </div>" & vbCrLf & "                    </div>" & vbCrLf & "                    <div class=""clear"">" & vbCrLf & "                    </div>" & vbCrLf & "                    "))
-            Dim folderMapping As HtmlGenericControl = Me.__BuildControlDivPhysicalFolderMapping()
-            parser.AddParsedSubObject(folderMapping)
+            parser.AddParsedSubObject(Me.__BuildControlDivPhysicalFolderMapping())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                    <div class=""clear"">" & vbCrLf & "                    </div>" & vbCrLf & "                    "))
-            Dim paymentDetails As HtmlGenericControl = Me.__BuildControlDivPaymentDetailsDiv()
-            parser.AddParsedSubObject(paymentDetails)
+            parser.AddParsedSubObject(Me.__BuildControlDivPaymentDetailsDiv())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                    <div class=""clear"">" & vbCrLf & "                    </div>" & vbCrLf & "                    <div id=""DivUpdate"">" & vbCrLf & "                        "))
-            Dim message As HtmlGenericControl = Me.__BuildControldivMessage()
-            parser.AddParsedSubObject(message)
+            parser.AddParsedSubObject(Me.__BuildControldivMessage())
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(4691, 425, True))
-            Dim mode As HtmlInputHidden = Me.__BuildControlhidMode()
-            parser.AddParsedSubObject(mode)
+            parser.AddParsedSubObject(Me.__BuildControlhidMode())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                            "))
-            Dim update As HtmlInputButton = Me.__BuildControlbtnUpdate()
-            parser.AddParsedSubObject(update)
+            parser.AddParsedSubObject(Me.__BuildControlbtnUpdate())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                            "))
-            Dim savePayment As HtmlInputButton = Me.__BuildControlbtnSavePayment()
-            parser.AddParsedSubObject(savePayment)
+            parser.AddParsedSubObject(Me.__BuildControlbtnSavePayment())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                        </div>" & vbCrLf & "                        "))
-            Dim savingMessage As HtmlGenericControl = Me.__BuildControlSvingMasg()
-            parser.AddParsedSubObject(savingMessage)
+            parser.AddParsedSubObject(Me.__BuildControlSvingMasg())
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(5116, 745, True))
-            Dim gatewayName As HtmlInputText = Me.__BuildControltxtGatewayName()
-            parser.AddParsedSubObject(gatewayName)
+            parser.AddParsedSubObject(Me.__BuildControltxtGatewayName())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                    "))
-            Dim pgCode As HtmlInputHidden = Me.__BuildControlhidPgcode()
-            parser.AddParsedSubObject(pgCode)
+            parser.AddParsedSubObject(Me.__BuildControlhidPgcode())
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(5861, 310, True))
-            Dim merchantId As HtmlInputText = Me.__BuildControltxtMerchantID()
-            parser.AddParsedSubObject(merchantId)
+            parser.AddParsedSubObject(Me.__BuildControltxtMerchantID())
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(6171, 313, True))
-            Dim saltKey As HtmlInputText = Me.__BuildControltxtSaltKey()
-            parser.AddParsedSubObject(saltKey)
+            parser.AddParsedSubObject(Me.__BuildControltxtSaltKey())
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(6484, 315, True))
-            Dim serviceProvider As HtmlInputText = Me.__BuildControltxtServiceProvider()
-            parser.AddParsedSubObject(serviceProvider)
+            parser.AddParsedSubObject(Me.__BuildControltxtServiceProvider())
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(6799, 307, True))
-            Dim baseUrl As HtmlInputText = Me.__BuildControltxtBaseUrl()
-            parser.AddParsedSubObject(baseUrl)
+            parser.AddParsedSubObject(Me.__BuildControltxtBaseUrl())
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(7106, 310, True))
-            Dim successUrl As HtmlInputText = Me.__BuildControltxtSuccessUrl()
-            parser.AddParsedSubObject(successUrl)
+            parser.AddParsedSubObject(Me.__BuildControltxtSuccessUrl())
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(7416, 310, True))
-            Dim failureUrl As HtmlInputText = Me.__BuildControltxtFailureUrl()
-            parser.AddParsedSubObject(failureUrl)
+            parser.AddParsedSubObject(Me.__BuildControltxtFailureUrl())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                </td>" & vbCrLf & "                            </tr>" & vbCrLf & "                            <tr>" & vbCrLf & "                                <td>" & vbCrLf & "                                    "))
-            Dim active As HtmlInputCheckBox = Me.__BuildControlchkActive()
-            parser.AddParsedSubObject(active)
+            parser.AddParsedSubObject(Me.__BuildControlchkActive())
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(7726, 372, True))
-            Dim pgSuccess As HtmlGenericControl = Me.__BuildControldivPGSuccess()
-            parser.AddParsedSubObject(pgSuccess)
+            parser.AddParsedSubObject(Me.__BuildControldivPGSuccess())
             ' Offset 8098 and length 1103 end at 9201, where the page-level slice starts.
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(8098, 1103, True))
         End Sub
@@ -1693,14 +1592,12 @@ Namespace ASP
             ctrl.ID = "formGenSettings"
             Dim parser As IParserAccessor = CType(ctrl, IParserAccessor)
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "    "))
-            Dim scriptManager As ScriptManager = Me.__BuildControlScriptmanager1()
-            parser.AddParsedSubObject(scriptManager)
+            parser.AddParsedSubObject(Me.__BuildControlScriptmanager1())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "    <div class=""content_box"">" & vbCrLf & "           " & vbCrLf & "        <h2>" & vbCrLf & "            General Settings</h2>" & vbCrLf & "        "))
             ' The ScriptManager was added to the form just before this panel. ASP.NET AJAX
             ' requires the ScriptManager to appear before any control that needs it, so moving it
             ' below the panel breaks partial rendering.
-            Dim updatePanel As UpdatePanel = Me.__BuildControlupdPatientList()
-            parser.AddParsedSubObject(updatePanel)
+            parser.AddParsedSubObject(Me.__BuildControlupdPatientList())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "   " & vbCrLf & "        </div>" & vbCrLf & "    "))
             Return ctrl
         End Function
@@ -1717,8 +1614,7 @@ Namespace ASP
             ' starts. Changing one slice's length means shifting the offset of every slice after
             ' it.
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(9201, 20167, True))
-            Dim form As HtmlForm = Me.__BuildControlformGenSettings()
-            parser.AddParsedSubObject(form)
+            parser.AddParsedSubObject(Me.__BuildControlformGenSettings())
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "</body>" & vbCrLf & "</html>" & vbCrLf))
         End Sub
 
