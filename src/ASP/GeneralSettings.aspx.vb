@@ -1169,7 +1169,7 @@ Namespace ASP
             Dim Container As RepeaterItem = CType(target.BindingContainer, RepeaterItem)
             ' The box is checked only when DEFAULTVAL equals "Y". Any other value, "N" included,
             ' leaves it unchecked.
-            target.Checked = CBool(If(Container.DataItem("DEFAULTVAL") = "Y", "true", "false"))
+            target.Checked = (Container.DataItem("DEFAULTVAL") = "Y")
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()> _
