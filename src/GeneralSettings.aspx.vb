@@ -60,7 +60,7 @@ Partial Class PP_GeneralSettings
             Dim objHospital As New HospitalBLL
             Dim objMultiHospitalBll As New MultiHospitalBLL
             Dim objCriteria As New Criteria
-            Dim objHospitalDto As New HospitalDto
+            Dim objHospitalDto As HospitalDto
                 Dim selectItem As New ListItem("------Select------", "")
                 ' The default hospital code is read before the Active filter is added, so that
                 ' lookup runs with empty criteria. If the code is not among the active
@@ -118,16 +118,14 @@ Partial Class PP_GeneralSettings
         End Try
     End Sub
     Private Sub FillPortalLabBillingOutlets()
-        Dim _dtLbo As New DataTable
+        Dim _dtLbo As DataTable
         Dim selectItem As New ListItem("------Select------", "")
-        Dim _lboView As DataView
         Dim _bll As New PortalUserBLL
         Try
             _dtLbo = _bll.GetBillCounters(cmbHospital.SelectedValue)
             ' CopyToDataTable throws when no bill counter has OUTLETWISE_ITEMS='N'. The catch then
             ' logs it and cmbDefLabOut keeps whatever items it already had.
-            _lboView = _dtLbo.Select("OUTLETWISE_ITEMS='N'").CopyToDataTable.DefaultView
-            cmbDefLabOut.DataSource = _lboView.Table
+            cmbDefLabOut.DataSource = _dtLbo.Select("OUTLETWISE_ITEMS='N'").CopyToDataTable
             cmbDefLabOut.DataTextField = "BCC_DESC"
             cmbDefLabOut.DataValueField = "BC_CODE"
             cmbDefLabOut.DataBind()
@@ -138,10 +136,9 @@ Partial Class PP_GeneralSettings
     End Sub
     Private Sub FillPortalDoctors()
         Try
-            Dim _dtDoc As New DataTable
+            Dim _dtDoc As DataTable
             Dim selectItem As New ListItem("------Select------", "")
             Dim _crit As New Criteria
-            _crit.Clear()
             ' Central hospitals list the doctors of the selected hospital. Other hospitals list
             ' all active doctors.
             If Session("CentralHospital") = "Y" Then
@@ -164,10 +161,9 @@ Partial Class PP_GeneralSettings
     
     <WebMethod()> _
     Public Shared Function LoadAjax(ByVal paramData As Dictionary(Of String, String)) As String
-        Dim mDt As New DataTable
+        Dim mDt As DataTable
         Dim _bll As New PortalUserBLL
         Dim sb As StringBuilder = New StringBuilder
-        sb.Append("")
         Try
             ' Len of a missing session value is 0, so an expired session returns a one-line notice
             ' instead of results. A Type other than "Procedure" or "Files" returns an empty
@@ -195,8 +191,7 @@ Partial Class PP_GeneralSettings
                         sb.AppendLine("</Ul>")
                     End If
                 Case "Files"
-                    mDt.Clear()
-                    mDt = New PortalUserBLL().GetFileNames(paramData("sFilter"), paramData("SelId"))
+                    mDt = _bll.GetFileNames(paramData("sFilter"), paramData("SelId"))
                     If mDt.Rows.Count > 0 Then sb.AppendLine("<Ul>")
                     For Each drr As DataRow In mDt.Rows
                         ' For files, both the name and the shown match are upper-cased, so
@@ -457,8 +452,7 @@ Partial Class PP_GeneralSettings
     ''' </summary>
     Private Sub FillPortalSettings()
         Try
-            Dim _dtSettings As New DataTable
-            _dtSettings = _PortalUsrBll.GetPortalGeneralSettings(cmbHospital.SelectedValue.Trim)
+            Dim _dtSettings As DataTable = _PortalUsrBll.GetPortalGeneralSettings(cmbHospital.SelectedValue.Trim)
             _genFun.RunScript(Me, "$('#DivMain').slideDown(300);", True)
             If _dtSettings.Rows.Count > 0 Then
                 FillPortalUsers()
@@ -831,9 +825,7 @@ Partial Class PP_GeneralSettings
             lstPhysicalFolders.DataTextField = "PHY_DESC"
             lstPhysicalFolders.DataValueField = "PHY_SLNO"
             lstPhysicalFolders.DataBind()
-            Dim _SelIds As String = hidSelids.Value
-            _SelIds = _SelIds & "," & hidFileNo.Value.Trim
-            hidSelids.Value = _SelIds
+            hidSelids.Value = hidSelids.Value & "," & hidFileNo.Value.Trim
             hidFileNo.Value = String.Empty
             txtPhysicalFile.Value = String.Empty
 
@@ -912,7 +904,6 @@ Partial Class PP_GeneralSettings
                 Return
             End If
             Dim objGenSettDto As New PortalPGSettingsDTO
-            Dim _dt As Object
             With objGenSettDto
 
                 .Pg_Name = txtGatewayName.Value.Trim
@@ -938,8 +929,7 @@ Partial Class PP_GeneralSettings
                 .MultiHospitalCode = cmbHospital.SelectedValue
 
             End With
-            _dt = New Object
-            _dt = New PortalUserBLL().SaveEditPaymentGateWay(objGenSettDto)
+            Dim _dt As Object = New PortalUserBLL().SaveEditPaymentGateWay(objGenSettDto)
             ' SaveEditPaymentGateWay returns a Boolean for success or failure. Any other result is
             ' shown as text in divPGSuccess.
             If TypeOf _dt Is Boolean Then
@@ -1033,17 +1023,13 @@ Partial Class PP_GeneralSettings
                 cmbAdvProcedure.DataValueField = "PD_CODE"
                 cmbAdvProcedure.DataBind()
                 cmbAdvProcedure.Items.Insert(0, pItem)
-                Dim _dt As New DataTable
-                _dt = _mDt.Copy
-                cmbConsProcedure.DataSource = _dt
+                cmbConsProcedure.DataSource = _mDt.Copy
                 cmbConsProcedure.DataTextField = "PDC_DESC"
                 cmbConsProcedure.DataValueField = "PD_CODE"
                 cmbConsProcedure.DataBind()
                 cmbConsProcedure.Items.Insert(0, cItem)
 
-                Dim _dtNew As New DataTable
-                _dtNew = _mDt.Copy
-                cmbNewRegProcedure.DataSource = _dtNew
+                cmbNewRegProcedure.DataSource = _mDt.Copy
                 cmbNewRegProcedure.DataTextField = "PDC_DESC"
                 cmbNewRegProcedure.DataValueField = "PD_CODE"
                 cmbNewRegProcedure.DataBind()
@@ -1067,17 +1053,16 @@ Partial Class PP_GeneralSettings
                             ' The command argument is matched as a quoted string against PG_SLNO.
                             Dim drr() As DataRow = _mDt.Select("[PG_SLNO]='" & _code & "'")
                             If drr.Count > 0 Then
-                                Dim _tmDt As DataTable = drr.CopyToDataTable
                                 hidPgcode.Value = _code
-                                txtGatewayName.Value = _tmDt.Rows(0)("PGC_PAYGATEWAYNAME")
-                                txtMerchantID.Value = _tmDt.Rows(0)("PGC_MERCHANTKEY")
-                                txtSaltKey.Value = _tmDt.Rows(0)("PGC_HASHKEY")
+                                txtGatewayName.Value = drr(0)("PGC_PAYGATEWAYNAME")
+                                txtMerchantID.Value = drr(0)("PGC_MERCHANTKEY")
+                                txtSaltKey.Value = drr(0)("PGC_HASHKEY")
 
-                                txtServiceProvider.Value = _tmDt.Rows(0)("PGC_SERVICEPROVIDER")
-                                txtBaseUrl.Value = _tmDt.Rows(0)("PGC_SENTURL")
-                                txtSuccessUrl.Value = _tmDt.Rows(0)("PGC_SUCCESSURL")
-                                txtFailureUrl.Value = _tmDt.Rows(0)("PGC_FAILUREURL")
-                                If _tmDt.Rows(0)("PGC_ACTIVE") = "Y" Then
+                                txtServiceProvider.Value = drr(0)("PGC_SERVICEPROVIDER")
+                                txtBaseUrl.Value = drr(0)("PGC_SENTURL")
+                                txtSuccessUrl.Value = drr(0)("PGC_SUCCESSURL")
+                                txtFailureUrl.Value = drr(0)("PGC_FAILUREURL")
+                                If drr(0)("PGC_ACTIVE") = "Y" Then
                                     chkActive.Checked = True
                                 Else
                                     chkActive.Checked = False
