@@ -87,12 +87,12 @@ Partial Class PP_GeneralSettings
             _genFun.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
     End Sub
-    Private Sub FillPortalUsers(Optional ByVal AllU As Char = "N")
+    Private Sub FillPortalUsers(Optional ByVal allUsers As Char = "N")
         Dim _dtUsers As DataTable
 
         Try
             Dim selectItem As New ListItem("------Select------", "")
-            _dtUsers = _PortalUsrBll.GetUsers("", AllU)
+            _dtUsers = _PortalUsrBll.GetUsers("", allUsers)
             cmbDefltPrtluser.DataSource = _dtUsers
             cmbDefltPrtluser.DataTextField = "USC_NAME"
             cmbDefltPrtluser.DataValueField = "US_CODE"
@@ -843,7 +843,7 @@ Partial Class PP_GeneralSettings
         Dim _dt As New DataTable
         Dim _dr As DataRow
 
-        Dim _duprows() As DataRow
+        Dim _removedRows() As DataRow
         Try
             _dt.Columns.Add("PHY_SLNO")
             _dt.Columns.Add("PHY_DESC")
@@ -864,9 +864,9 @@ Partial Class PP_GeneralSettings
             ' The warning branch runs only when the list box has no items. If items exist but none
             ' are selected, the list is rebound unchanged.
             If _dt.Rows.Count > 0 Then
-                _duprows = _dt.[Select]("[PHY_SLNO] IN (" & _SelIds & ")")
-                If _duprows.Count > 0 Then
-                    For Each _drr As DataRow In _duprows
+                _removedRows = _dt.Select("[PHY_SLNO] IN (" & _SelIds & ")")
+                If _removedRows.Count > 0 Then
+                    For Each _drr As DataRow In _removedRows
                         _dt.Rows.Remove(_drr)
                     Next
                 End If
@@ -903,8 +903,8 @@ Partial Class PP_GeneralSettings
             If ValidateData() = False Then
                 Return
             End If
-            Dim objGenSettDto As New PortalPGSettingsDTO
-            With objGenSettDto
+            Dim objPGSettDto As New PortalPGSettingsDTO
+            With objPGSettDto
 
                 .Pg_Name = txtGatewayName.Value.Trim
                 .Pg_MerchantId = txtMerchantID.Value
@@ -929,11 +929,11 @@ Partial Class PP_GeneralSettings
                 .MultiHospitalCode = cmbHospital.SelectedValue
 
             End With
-            Dim _dt As Object = New PortalUserBLL().SaveEditPaymentGateWay(objGenSettDto)
+            Dim _result As Object = New PortalUserBLL().SaveEditPaymentGateWay(objPGSettDto)
             ' SaveEditPaymentGateWay returns a Boolean for success or failure. Any other result is
             ' shown as text in divPGSuccess.
-            If TypeOf _dt Is Boolean Then
-                If _dt = True Then
+            If TypeOf _result Is Boolean Then
+                If _result = True Then
                     _genFun.RunScript(Me, "ShowError('Info','Data Updated Successfully');", True)
                     _genFun.RunScript(Me, "ShowDialog();", False)
                     LoadPaymentGateways()
@@ -943,7 +943,7 @@ Partial Class PP_GeneralSettings
                 End If
 
             Else
-                divPGSuccess.InnerText = _dt
+                divPGSuccess.InnerText = _result
                 _genFun.RunScript(Me, "$('#divPGSuccess').show();", True)
                 _genFun.RunScript(Me, "ShowDialog();", False)
             End If
